@@ -1,0 +1,42 @@
+Public Class ToolPencil
+    Inherits Tool
+    Public Sub New(base As LevelEditor)
+        MyBase.New(base)
+
+    End Sub
+    Public Overrides Sub OnMouseDown(e As MouseEventArgs)
+        ' With nothing selected, painting never starts because isMouseDown stays unchanged.
+        If baseEditor.baseForm.SelectedBrick Is Nothing Then Return
+        baseEditor.isMouseDown = True 'so it knows to start painting
+        Console.WriteLine((e.X \ 16) & "-" & (e.Y \ 16))
+        ' Pixels map to 16-pixel cells, so x = 37 gives column 2.
+        Dim brick = New Block((e.X \ 16), e.Y \ 16, baseEditor.baseForm.SelectedBrick.id, 0)
+        ' Ids 500 and up go to the background layer 1. Keep this threshold matched with
+        ' OnMouseMove.
+        Dim isBl As Boolean = brick.Brick > 499
+        If isBl Then
+            brick.Layer = 1
+        End If
+        baseEditor.DrawBrick(brick)
+    End Sub
+
+    Public Overrides Sub OnMouseMove(e As MouseEventArgs)
+        If baseEditor.baseForm.SelectedBrick Is Nothing Then Return
+        If baseEditor.isMouseDown Then
+            Dim brick = New Block((e.X \ 16), e.Y \ 16, baseEditor.baseForm.SelectedBrick.id, 0)
+            If Not (brick.Brick < 500) Then
+                brick.Layer = 1
+            End If
+                baseEditor.DrawBrick(brick)
+
+        End If
+
+
+    End Sub
+
+    Public Overrides Sub OnMouseUp(e As MouseEventArgs)
+        ' If the selection is cleared mid-drag, this returns early and isMouseDown stays True.
+        If baseEditor.baseForm.SelectedBrick Is Nothing Then Return
+        baseEditor.isMouseDown = False
+    End Sub
+End Class
