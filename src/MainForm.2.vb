@@ -269,8 +269,6 @@ Public Class MainForm
 
         'Initialize all images and FOLDERS for bricks
         ' Texture images for the map editor
-        backgroundThread.IsBackground = True
-        backgroundThread.Start()
         uTempPanel.AutoScroll = True
         uTempPanel.AutoScrollMinSize = New Size(100, 100)
         _editArea = New LevelEditor(Me)
@@ -281,6 +279,9 @@ Public Class MainForm
         _miniMap.BringToFront()
 
         SelectedTool = New ToolPencil(_editArea)
+        ' Started last: the thread resizes _editArea, which must exist by then.
+        backgroundThread.IsBackground = True
+        backgroundThread.Start()
     End Sub
 
     ''' <summary>

@@ -1,0 +1,3 @@
+' Stand-in for the game's client library: the signed-in client.
+Public Class ReservedTypeOne
+End Class
