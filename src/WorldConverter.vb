@@ -50,6 +50,20 @@ Public Class WorldConverter
         End If
 
         Dim split = fileName.Split(".")
+        Select Case split(split.Length - 1)
+            Case "xml"
+                LoadDataXML(fileName)
+            Case "eelevel"
+                LoadDataOld(fileName)
+            Case "sav"
+                If My.Computer.FileSystem.ReadAllText(fileName).StartsWith("ANIMATOR SAV") Then
+                    LoadAnimatorSavV04(fileName)
+                Else
+                    LoadAnimatorSavGlobal(fileName)
+                End If
+            Case "png"
+                FromPic(fileName)
+        End Select
     End Sub
     Public Sub New(ByVal world As World)
         currWorld = New World()
@@ -61,6 +75,18 @@ Public Class WorldConverter
 
     Public Sub Save(ByVal filename As String, Optional ByVal image As System.Drawing.Bitmap = Nothing)
         Dim split = filename.Split(".")
+        If image IsNot Nothing Then
+            ToPic(filename, image)
+            Return
+        End If
+        Select Case split(split.Length - 1)
+            Case "xml"
+                SaveDataXML(filename)
+            Case "eelevel"
+                SaveDataOld(filename)
+            Case "sav"
+                SaveAnimatorSavGlobal(filename)
+        End Select
     End Sub
 
     Private Sub LoadDataOld(ByVal fileName as String)
@@ -68,7 +94,18 @@ Public Class WorldConverter
 
         br = New System.IO.BinaryReader(New System.IO.FileStream(fileName, IO.FileMode.Open))
 
-        currWorld = New World(br.ReadInt32(), br.ReadInt32())
+        currWorld = New World(br.ReadInt16(), br.ReadInt16())
+        br.ReadByte()
+        br.ReadBoolean()
+
+        For x As Integer = 0 To currWorld.width - 1
+            For y As Integer = 0 To currWorld.height - 1
+                currWorld.blocks(x)(y)(0) = New Block(x, y, br.ReadInt16(), 0)
+                currWorld.blocks(x)(y)(1) = New Block(x, y, br.ReadInt16(), 1)
+            Next
+        Next
+
+        br.Close()
 
         Return
     End Sub
@@ -94,8 +131,13 @@ Public Class WorldConverter
         cy = CShort(cx - 1)
 
         For x = 0 To cy
-
+            For y As Short = 0 To CShort(cz - 1)
+                bw.Write(CShort(currWorld.blocks(x)(y)(0).Brick))
+                bw.Write(CShort(currWorld.blocks(x)(y)(1).Brick))
+            Next
         Next
+
+        bw.Close()
     End Sub
     Private Sub LoadDataXML(ByVal fileName As String)
         Dim serialise As System.Xml.Serialization.XmlSerializer
@@ -179,6 +221,8 @@ Public Class WorldConverter
             Next
         Next
 
+        br.Close()
+
         Return
     End Sub
     Private Sub SaveAnimatorSavGlobal(ByVal fileName As String)
@@ -215,6 +259,8 @@ Public Class WorldConverter
                 End Select
             Next
         Next
+
+        bw.Close()
 
         Return
     End Sub
