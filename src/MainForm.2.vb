@@ -62,11 +62,15 @@ Public Class MainForm
                                 dialog.levelId = dialog.levelId.Replace("-", " ")
                             End If
                             _levelId = dialog.levelId
+                            _connection = _client.Join(_levelId, EEConnect)
+                            _sync = New Synchronizer(_connection)
+                            _connection.Send("access", dialog.editKey)
                             AddHandler _sync.ServerBlock, AddressOf _sync_ServerBlock
                             AddHandler _sync.GotWorld, AddressOf _sync_GotWorld
                             AddHandler _sync.SyncUpdate, AddressOf _sync_SyncUpdate
                             _isLiveEdit = dialog.isLive
                             xLiveEditMenuButton.Checked = dialog.isLive
+                            _connection.Send("init")
                             xConnectMenuButton.Text = "Disconnect"
                             _isConnected = True
                             WriteConsole("Connected")
@@ -80,6 +84,7 @@ Public Class MainForm
                 Loop
             Else
                 'Disconnect
+                _connection.Disconnect()
                 xConnectMenuButton.Text = "Connect"
                 _isConnected = False
                 WriteConsole("Disconnected")
@@ -224,6 +229,7 @@ Public Class MainForm
                 If Not loginDialog.IsCancel Then
                     WriteConsole("Logging in...")
                     Try
+                        _client = New ReservedTypeOne(loginDialog.Email, loginDialog.Password)
                         If loginDialog.IsRemembered Then
                             My.Settings.Remember = True
                             My.Settings.Username = loginDialog.Email

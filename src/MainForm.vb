@@ -105,23 +105,34 @@ Public Class Block
     Public Shared Function FromPacket(ByVal m As Message) As Block
         Dim result As Block = Nothing
 
+        Select Case m.Type
+            Case "block"
+                result = FromBlockPacket(m)
+            Case "coindoor"
+                result = FromCoinDoorPacket(m)
+            Case "sound"
+                result = FromSoundPacket(m)
+            Case "portal"
+                result = FromPortalPacket(m)
+        End Select
+
         Return result
     End Function
 
     Public Shared Function FromBlockPacket(ByVal m As Message) As Block
-        Return Nothing
+        Return New Block(CInt(m(Synchronizer.BlockX)), CInt(m(Synchronizer.BlockY)), CInt(m(Synchronizer.BlockBrick)), CInt(m(Synchronizer.BlockLayer)))
     End Function
 
     Public Shared Function FromCoinDoorPacket(ByVal m As Message) As Block
-        Return Nothing
+        Return New Block(CInt(m(Synchronizer.CoindoorX)), CInt(m(Synchronizer.CoindoorY)), CInt(m(Synchronizer.CoindoorBrick)), 0, CInt(m(Synchronizer.CoindoorCount)))
     End Function
 
     Public Shared Function FromSoundPacket(ByRef m As Message) As Block
-        Return Nothing
+        Return New Block(CInt(m(Synchronizer.SoundX)), CInt(m(Synchronizer.SoundY)), CInt(m(Synchronizer.SoundBrick)), 0, CInt(m(Synchronizer.SoundID)))
     End Function
 
     Public Shared Function FromPortalPacket(ByVal m As Message) As Block
-        Return Nothing
+        Return New Block(CInt(m(Synchronizer.PortalX)), CInt(m(Synchronizer.PortalY)), CInt(m(Synchronizer.PortalBrick)), 0, CInt(m(Synchronizer.PortalDirection)), CInt(m(Synchronizer.PortalID)), CInt(m(Synchronizer.PortalTarget)))
     End Function
 
     ''' <summary>

@@ -21,8 +21,32 @@ Public Class Synchronizer
         _blocksPlaced = New List(Of Block)()
     End Sub
 
-    Private Sub Game_DataReceived(sender As Object, m As Message)
+    Public Sub New(ByVal connection As ReservedTypeTwo)
+        Me.New()
+        _connection = connection
+        AddHandler _connection.DataReceived, AddressOf Game_DataReceived
+        AddHandler _connection.Disconnected, AddressOf _connection_Disconnected
+    End Sub
 
+    Private Sub Game_DataReceived(sender As Object, m As Message)
+        If m.Type = "init" Then
+            _token = DeRot(CStr(m(InitKey)))
+            Dim converter = New WorldConverter()
+            converter.FromInit(m)
+            ServerWorld = converter.currWorld
+            RaiseEvent GotWorld(Me, ServerWorld)
+            Return
+        End If
+
+        Dim brick = Block.FromPacket(m)
+        If brick Is Nothing Then Return
+        ServerWorld.blocks(brick.X)(brick.Y)(brick.Layer) = brick
+        If SyncClient AndAlso _blockList.Contains(brick) Then
+            _blocksPlaced.Add(brick)
+            _syncBlocks += 1
+            RaiseEvent SyncUpdate(Me, _syncBlocks, _totalBlocks)
+        End If
+        RaiseEvent ServerBlock(Me, brick)
     End Sub
 
     Private Sub _connection_Disconnected(ByVal sender As Object, ByVal reason As String)
@@ -191,6 +215,7 @@ Public Class Synchronizer
                 ' Sleeps 10 ms per queued block, so 200 queued blocks make each pass take about 2
                 ' seconds.
                 For Each brick As Block In _blockList
+                    _connection.Send(_token, brick.Layer, brick.X, brick.Y, brick.Brick)
                     System.Threading.Thread.Sleep(10)
                 Next
                 ' With no differing blocks both counters are 0, so this exits after the first

@@ -362,6 +362,13 @@ Public Class WorldConverter
         image.Save(filename, System.Drawing.Imaging.ImageFormat.Png)
     End Sub
 
-    Public Sub FromInit(m As System.Windows.Forms.Message)
+    Public Sub FromInit(m As Message)
+        ' The level's size travels in the init's unnamed fields 14 and 15.
+        currWorld = New World(CInt(m(14)), CInt(m(15)))
+
+        For i As Integer = Synchronizer.InitRoomdataStart To m.Count - 4 Step 4
+            Dim brick = New Block(CInt(m(i + World.ROOMDATA_X)), CInt(m(i + World.ROOMDATA_Y)), CInt(m(i)), CInt(m(i + World.ROOMDATA_LAYER)))
+            currWorld.blocks(brick.X)(brick.Y)(brick.Layer) = brick
+        Next
     End Sub
 End Class

@@ -35,6 +35,26 @@ Public Class UiHelper
         form.SelectedTool.OnMouseUp(New MouseEventArgs(MouseButtons.Left, 1, x2 * 16 + 8, y * 16 + 8, 0))
     End Sub
 
+    Public Shared Sub LogIn(form As MainForm, email As String, Optional remember As Boolean = False)
+        Answer(Of LoginForm)(Sub(d)
+                                 d.xEmailTextBox.Text = email
+                                 d.xPasswordTextBox.Text = "secret"
+                                 d.xRememberCheckBox.Checked = remember
+                                 d.xLoginButton.PerformClick()
+                             End Sub)
+        form.xLogInMenuButton.PerformClick()
+    End Sub
+
+    Public Shared Sub Connect(form As MainForm, level As String, editKey As String, live As Boolean)
+        Answer(Of ConnectForm)(Sub(d)
+                                   d.xLevelTextBox.Text = level
+                                   d.xEditTextBox.Text = editKey
+                                   d.xLiveCheckBox.Checked = live
+                                   d.xConnectButton.PerformClick()
+                               End Sub)
+        form.xConnectMenuButton.PerformClick()
+    End Sub
+
     Public Shared Sub Pump(done As Func(Of Boolean), Optional seconds As Integer = 20)
         Dim until = DateTime.Now.AddSeconds(seconds)
         While Not done()
@@ -47,7 +67,7 @@ Public Class UiHelper
     Public Shared Sub Answer(Of T As Form)(answer As Action(Of T))
         Dim timer = New Timer() With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   Dim dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                   Dim dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
                                    If dialog Is Nothing Then Return
                                    timer.Dispose()
                                    answer(dialog)
