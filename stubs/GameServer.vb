@@ -46,10 +46,7 @@ Friend Class GameServer
                 Case "init"
                     If Not level.Listeners.Contains(connection) Then level.Listeners.Add(connection)
                     Dim values = New List(Of Object)(New Object(17) {})
-                    values(1) = connection.LevelId
                     values(5) = Rot13(level.Key)
-                    values(9) = connection.UserName
-                    values(10) = connection.CanEdit
                     values(14) = level.Bricks.GetLength(0)
                     values(15) = level.Bricks.GetLength(1)
                     For x As Integer = 0 To level.Bricks.GetLength(0) - 1

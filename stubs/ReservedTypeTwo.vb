@@ -5,12 +5,10 @@ Public Class ReservedTypeTwo
     Public Event Disconnected(sender As Object, reason As String)
 
     Friend ReadOnly LevelId As String
-    Friend ReadOnly UserName As String
     Friend CanEdit As Boolean
 
-    Friend Sub New(levelId As String, userName As String)
+    Friend Sub New(levelId As String)
         Me.LevelId = levelId
-        Me.UserName = userName
     End Sub
 
     Public Sub Send(type As String, ParamArray values As Object())

@@ -24,12 +24,6 @@ Public Class ConnectionTests
         settings.Save()
     End Sub
 
-    Private ReadOnly Property Area As LevelEditor
-        Get
-            Return UiHelper.EditArea(_form)
-        End Get
-    End Property
-
     ''' <summary>Another user's view of the level: a second connection's Synchronizer after its init.</summary>
     Private Function OtherUser() As Synchronizer
         Dim connection = New ReservedTypeOne("other@example.org", "secret").Join(_level, "Beta140")
@@ -111,7 +105,7 @@ Public Class ConnectionTests
         Place(New World(200, 200), 5, 6, 11)
         ConnectLive()
         Assert.That({_form.xStatusLabel.Text, _form.xConnectMenuButton.Text}, [Is].EqualTo({"Connected", "Disconnect"}))
-        Assert.That(Area.world.blocks(5)(6)(0).Brick, [Is].EqualTo(11))
+        Assert.That(UiHelper.EditArea(_form).world.blocks(5)(6)(0).Brick, [Is].EqualTo(11))
     End Sub
 
     <Test>
@@ -135,11 +129,11 @@ Public Class ConnectionTests
     Public Sub LiveEditDrawsServerBlocksOnlyWhileOn()
         ConnectLive()
         Dim world = Place(New World(200, 200), 5, 6, 11)
-        UiHelper.Pump(Function() Area.world.blocks(5)(6)(0).Brick = 11)
+        UiHelper.Pump(Function() UiHelper.EditArea(_form).world.blocks(5)(6)(0).Brick = 11)
         _form.xLiveEditMenuButton.PerformClick()
         Place(world, 7, 6, 12)
         Application.DoEvents()
-        Assert.That(Area.world.blocks(7)(6)(0).Brick, [Is].EqualTo(0))
+        Assert.That(UiHelper.EditArea(_form).world.blocks(7)(6)(0).Brick, [Is].EqualTo(0))
     End Sub
 
     <Test>
@@ -153,7 +147,7 @@ Public Class ConnectionTests
         Dim server = OtherUser().ServerWorld
         For x = 0 To 199
             For y = 0 To 199
-                Assert.That({server.blocks(x)(y)(0).Brick, server.blocks(x)(y)(1).Brick}, [Is].EqualTo({Area.world.blocks(x)(y)(0).Brick, Area.world.blocks(x)(y)(1).Brick}))
+                Assert.That({server.blocks(x)(y)(0).Brick, server.blocks(x)(y)(1).Brick}, [Is].EqualTo({UiHelper.EditArea(_form).world.blocks(x)(y)(0).Brick, UiHelper.EditArea(_form).world.blocks(x)(y)(1).Brick}))
             Next
         Next
     End Sub
