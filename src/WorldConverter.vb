@@ -116,7 +116,7 @@ Public Class WorldConverter
         Dim cz As Short
         Dim cy As Short
 
-        bw = New System.IO.BinaryWriter(New System.IO.FileStream(fileName, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write))
+        bw = New System.IO.BinaryWriter(New System.IO.FileStream(fileName, System.IO.FileMode.Create, System.IO.FileAccess.Write))
 
         cx = CShort(currWorld.width)
         ' CShort throws OverflowException for a width or height above 32767.
@@ -151,7 +151,11 @@ Public Class WorldConverter
         serialise = New System.Xml.Serialization.XmlSerializer(currWorld.GetType())
         reader = New System.IO.StreamReader(fileName)
 
-        currWorld = CType(serialise.Deserialize(reader), World)
+        Try
+            currWorld = CType(serialise.Deserialize(reader), World)
+        Finally
+            reader.Close()
+        End Try
         Try
             ' A third layer is folded into the front layer when its brick is nonzero, then each
             ' cell is cut back to layers 0 and 1. Any exception ends this pass and leaves the
@@ -167,8 +171,6 @@ Public Class WorldConverter
         Catch ex As Exception
 
         End Try
-
-        reader.Close()
 
         Return
     End Sub
@@ -229,7 +231,7 @@ Public Class WorldConverter
         Dim fs As System.IO.FileStream
         Dim bw As System.IO.BinaryWriter
 
-        fs = New System.IO.FileStream(fileName, System.IO.FileMode.Open)
+        fs = New System.IO.FileStream(fileName, System.IO.FileMode.Create)
         bw = New System.IO.BinaryWriter(fs)
 
         bw.Write(currWorld.width)
@@ -312,6 +314,7 @@ Public Class WorldConverter
                 Next
             Next
         Else
+            br.Close()
             Throw New Exception("This save type is not supported: " + New String(header))
         End If
 
@@ -332,13 +335,13 @@ Public Class WorldConverter
 
         For x = 0 To picBm.Width - 1
             For y = 0 To picBm.Height - 1
-                Dim pixel = New System.Drawing.Pen(picBm.GetPixel(x, y))
+                Dim pixel = picBm.GetPixel(x, y)
                 Dim blockValue As Integer = 0
 
                 ' The index of the first pen whose ARGB equals the pixel becomes the block id.
                 ' Unmatched colours give 0.
                 For Each clrPen As Pen In colors
-                    If clrPen IsNot Nothing AndAlso clrPen.Color.ToArgb() = pixel.Color.ToArgb() Then
+                    If clrPen IsNot Nothing AndAlso clrPen.Color.ToArgb() = pixel.ToArgb() Then
                         blockValue = System.Array.IndexOf(colors, clrPen)
                         Exit For
                     End If
@@ -353,6 +356,8 @@ Public Class WorldConverter
                 End If
             Next
         Next
+
+        picBm.Dispose()
     End Sub
     Private Sub ToPic(ByVal filename As String, ByVal image As System.Drawing.Bitmap)
         If Not My.Computer.FileSystem.FileExists(filename) Then

@@ -47,6 +47,21 @@ Public Class WorldConverterTests
         Assert.That(Bricks(New WorldConverter(file, Nothing).currWorld), [Is].EqualTo(Bricks(world)))
     End Sub
 
+    <TestCase("new.eelevel")>
+    <TestCase("new.sav")>
+    Public Sub SavingMakesAMissingFileAndCutsALongerOne(name As String)
+        Dim file = IO.Path.Combine(_path, name)
+        Dim fresh = IO.Path.Combine(_path, "fresh" & name)
+        IO.File.Delete(file)
+        IO.File.Delete(fresh)
+        Dim big = New WorldConverter(New World(60, 40))
+        big.Save(file)
+        Dim small = New WorldConverter(Painted())
+        small.Save(file)
+        small.Save(fresh)
+        Assert.That(New IO.FileInfo(file).Length, [Is].EqualTo(New IO.FileInfo(fresh).Length))
+    End Sub
+
     <Test>
     Public Sub SavKeepsTheNumOfCoinDoorsAndSounds()
         Dim file = IO.Path.Combine(_path, "nums.sav")
