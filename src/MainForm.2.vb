@@ -221,7 +221,11 @@ Public Class MainForm
             Dim loginDialog = New LoginForm() With {.IsRemembered = My.Settings.Remember}
             If My.Settings.Remember Then
                 loginDialog.Email = My.Settings.Username
-                loginDialog.Password = My.Settings.Password
+                Try
+                    loginDialog.Password = System.Text.Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(My.Settings.Password), Nothing, DataProtectionScope.CurrentUser))
+                Catch ex As Exception
+                    ' A password stored unencrypted, or by another user, is typed again.
+                End Try
             End If
 
             Do
@@ -233,7 +237,7 @@ Public Class MainForm
                         If loginDialog.IsRemembered Then
                             My.Settings.Remember = True
                             My.Settings.Username = loginDialog.Email
-                            My.Settings.Password = loginDialog.Password
+                            My.Settings.Password = Convert.ToBase64String(ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(loginDialog.Password), Nothing, DataProtectionScope.CurrentUser))
                             My.Settings.Save()
                         Else
                             My.Settings.Remember = False

@@ -86,6 +86,7 @@ Public Class ConnectionTests
                                       End Sub)
         _form.xLogInMenuButton.PerformClick()
         Assert.That(shown, [Is].EqualTo({"bob@example.org", "secret", "True"}))
+        Assert.That(Global.LevelEditor.My.MySettings.Default.Password, Does.Not.Contain("secret"))
     End Sub
 
     <Test>
