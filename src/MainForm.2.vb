@@ -133,8 +133,18 @@ Public Class MainForm
     ''' <param name="sender">The button control</param>
     ''' <param name="e">Event Arguments</param>
     Private Sub MenuSendChanges_Click(sender As Object, e As EventArgs) Handles xSendChangesMenuButton.Click
+        If Not _isConnected Then
+            MessageBox.Show("You must be connected to a level to send changes!")
+            Return
+        End If
         _sync.ClientWorld = _editArea.world
-        Dim syncThread As New Thread(AddressOf _sync.SyncWithClient)
+        Dim syncThread As New Thread(Sub()
+                                         Try
+                                             _sync.SyncWithClient()
+                                         Catch ex As Exception
+                                             WriteConsole(ex.Message)
+                                         End Try
+                                     End Sub)
         syncThread.IsBackground = True
         syncThread.Start()
     End Sub

@@ -167,8 +167,8 @@ Public Class Synchronizer
     End Function
 
     ''' <summary>
-    ''' Throws before setting SyncClient if the sizes differ. _totalBlocks and _blockList are not
-    ''' reset here, so each call adds to them.
+    ''' Throws before setting SyncClient if the sizes differ. Each call starts its counts and lists
+    ''' afresh, and ends once a pass gets no block confirmed.
     ''' </summary>
     Public Sub SyncWithClient()
         Dim x, y, z As Integer
@@ -178,6 +178,10 @@ Public Class Synchronizer
             Throw New Exception("Incompatible world sizes")
         End If
         SyncClient = True
+        _syncBlocks = 0
+        _totalBlocks = 0
+        _blockList.Clear()
+        _blocksPlaced.Clear()
         Dim lastWidth As Integer = ClientWorld.width - 1
         Dim lastHeight As Integer = ClientWorld.height - 1
         x = 0
@@ -231,6 +235,8 @@ Public Class Synchronizer
                         _blockList.Remove(brick)
                     Next
                     Console.WriteLine("Did a pass, still missing: " & _syncBlocks & "/" & _totalBlocks)
+                    ' The server took none of the blocks sent, so another pass would not either.
+                    If _tempHolder.Count = 0 Then Exit While
                 Else
 
                     keepGoing = False

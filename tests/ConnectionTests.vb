@@ -2,6 +2,7 @@ Public Class ConnectionTests
     Private _form As MainForm
     Private _level As String
     Private _console As IO.StringWriter
+    Private _printer As IO.TextWriter
     Private _stdout As IO.TextWriter
 
     <SetUp>
@@ -10,7 +11,8 @@ Public Class ConnectionTests
         _level = "PW" & Guid.NewGuid().ToString("N")
         _stdout = Console.Out
         _console = New IO.StringWriter()
-        Console.SetOut(IO.TextWriter.Synchronized(_console))
+        _printer = IO.TextWriter.Synchronized(_console)
+        Console.SetOut(_printer)
     End Sub
 
     <TearDown>
@@ -23,6 +25,13 @@ Public Class ConnectionTests
         settings.Password = ""
         settings.Save()
     End Sub
+
+    ''' <summary>What the editor printed; read under the writer's own lock, as the sync thread may be writing.</summary>
+    Private Function Printed() As String
+        SyncLock _printer
+            Return _console.ToString()
+        End SyncLock
+    End Function
 
     ''' <summary>Another user's view of the level: a second connection's Synchronizer after its init.</summary>
     Private Function OtherUser() As Synchronizer
@@ -143,8 +152,12 @@ Public Class ConnectionTests
         UiHelper.Paint(_form, 11, 2, 4, 3)
         UiHelper.Paint(_form, 500, 2, 3, 6)
         _form.xSendChangesMenuButton.PerformClick()
-        UiHelper.Pump(Function() _console.ToString().Contains("Sync finished") AndAlso _form.xProgressLabel.Text = "5/5 (100%)")
+        UiHelper.Pump(Function() Printed().Contains("Sync finished") AndAlso _form.xProgressLabel.Text = "5/5 (100%)")
         Assert.That(_form.xStatusProgressBar.Value, [Is].EqualTo(100))
+        ' A second send counts only the cells changed since the first.
+        UiHelper.Paint(_form, 12, 6, 7, 3)
+        _form.xSendChangesMenuButton.PerformClick()
+        UiHelper.Pump(Function() _form.xProgressLabel.Text = "2/2 (100%)")
         Dim server = OtherUser().ServerWorld
         For x = 0 To 199
             For y = 0 To 199
@@ -154,11 +167,42 @@ Public Class ConnectionTests
     End Sub
 
     <Test>
+    Public Sub SendChangesStopsWhenTheServerTakesNoBlock()
+        OtherUser()
+        UiHelper.LogIn(_form, "ann@example.org")
+        UiHelper.Connect(_form, _level, "wrong", True)
+        UiHelper.Paint(_form, 11, 2, 4, 3)
+        _form.xSendChangesMenuButton.PerformClick()
+        UiHelper.Pump(Function() Printed().Contains("Sync finished"))
+        Assert.That(OtherUser().ServerWorld.blocks(3)(3)(0).Brick, [Is].EqualTo(0))
+    End Sub
+
+    <Test>
+    Public Sub SendChangesNeedsAConnectionToALevelOfTheSameSize()
+        Dim shown As Form = Nothing
+        UiHelper.Answer(Of Form)(Sub(d)
+                                     shown = d
+                                     d.Close()
+                                 End Sub)
+        _form.xSendChangesMenuButton.PerformClick()
+        Assert.That(shown.GetType().Name, [Is].EqualTo("MessageBoxForm"))
+        UiHelper.LogIn(_form, "ann@example.org")
+        UiHelper.Connect(_form, _level, "key", False)
+        UiHelper.Answer(Of NewLevelForm)(Sub(d)
+                                             d.xSmallRadioButton.Checked = True
+                                             d.xCreateButton.PerformClick()
+                                         End Sub)
+        _form.xNewMenuButton.PerformClick()
+        _form.xSendChangesMenuButton.PerformClick()
+        UiHelper.Pump(Function() _form.xStatusLabel.Text = "Incompatible world sizes")
+    End Sub
+
+    <Test>
     Public Sub DisconnectEndsTheConnection()
         ConnectLive()
         _form.xConnectMenuButton.PerformClick()
         Assert.That({_form.xStatusLabel.Text, _form.xConnectMenuButton.Text}, [Is].EqualTo({"Disconnected", "Connect"}))
-        Assert.That(_console.ToString(), Does.Contain("Disconnected: "))
+        Assert.That(Printed(), Does.Contain("Disconnected: "))
     End Sub
 
     <Test>
