@@ -72,6 +72,7 @@ Public Class LevelEditor
                     DrawBrick(New Block(x, y, 0, 0), grfx)
                 Next
             Next
+            grfx.Dispose()
         End SyncLock
         ForceReload = True
         Me.Invalidate()
@@ -93,6 +94,7 @@ Public Class LevelEditor
                     Next
                 Next
             Next
+            grfx.Dispose()
         End SyncLock
         ForceReload = True
         miniMap.Invalidate()
@@ -104,6 +106,7 @@ Public Class LevelEditor
         SyncLock lckImage
             Dim grfx As Graphics = Graphics.FromImage(Image)
             DrawBrick(brick, grfx)
+            grfx.Dispose()
         End SyncLock
     End Sub
     ''' <summary>

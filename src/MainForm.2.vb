@@ -349,8 +349,9 @@ Public Class MainForm
                         Else
                             'If image not found...
                             brickImg = New Bitmap(16, 16)
-                            Dim g As Graphics = Graphics.FromImage(brickImg)
-                            g.FillRectangle(New SolidBrush(brickColor), 0, 0, 16, 16)
+                            Using g As Graphics = Graphics.FromImage(brickImg), brush As New SolidBrush(brickColor)
+                                g.FillRectangle(brush, 0, 0, 16, 16)
+                            End Using
                         End If
                         _bricks(id) = brickImg
                     End If
@@ -360,6 +361,7 @@ Public Class MainForm
                 'Ignore!
             End Try
         End While
+        parser.Close()
         ResizeTabContainer(200, 200)
         Invoke(New ToolbarHandler(AddressOf GeneratePaletteTabs), New Object() {True})
     End Sub
@@ -439,6 +441,7 @@ Public Class MainForm
                 ' Do nothing on exception.
             End Try
         Loop
+        parser.Close()
         If currTool.Items.Count > 0 AndAlso Not concatOldStrip Then
             finalBricks(categoryNumber).Add(currTool)
             Console.WriteLine("Adding " & categoryName & " to " & categoryNumber.ToString())

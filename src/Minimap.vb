@@ -42,6 +42,7 @@ Public Class Minimap
             MapHeight = height
             Me.Size = New Size(width, height)
             ' The new bitmap drops every cell drawn before.
+            Image.Dispose()
             Image = New Bitmap(width, height)
             ' Keeps a 25-pixel gap from the parent's bottom-right corner, so Parent must be set
             ' first. A parent of 800x600 and a map of 200x150 give (575, 425).

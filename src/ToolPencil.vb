@@ -35,8 +35,8 @@ Public Class ToolPencil
     End Sub
 
     Public Overrides Sub OnMouseUp(e As MouseEventArgs)
-        ' If the selection is cleared mid-drag, this returns early and isMouseDown stays True.
-        If baseEditor.baseForm.SelectedBrick Is Nothing Then Return
+        ' Cleared before the selection check, so a selection cleared mid-drag still ends the drag.
         baseEditor.isMouseDown = False
+        If baseEditor.baseForm.SelectedBrick Is Nothing Then Return
     End Sub
 End Class
