@@ -29,7 +29,7 @@ Partial Class ConnectForm
         Me.xCancelButton = New System.Windows.Forms.Button()
         Me.xConnectButton = New System.Windows.Forms.Button()
         Me.xLiveCheckBox = New System.Windows.Forms.CheckBox()
-        Me.xErrorLayer = New System.Windows.Forms.Label()
+        Me.xErrorLabel = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
         'xLevelTextBox
@@ -93,17 +93,17 @@ Partial Class ConnectForm
         Me.xLiveCheckBox.Text = "Live"
         Me.xLiveCheckBox.UseVisualStyleBackColor = True
         '
-        'xErrorLayer
+        'xErrorLabel
         '
-        Me.xErrorLayer.AutoSize = True
-        Me.xErrorLayer.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.xErrorLayer.ForeColor = System.Drawing.Color.Red
-        Me.xErrorLayer.Location = New System.Drawing.Point(30, 11)
-        Me.xErrorLayer.Name = "xErrorLayer"
-        Me.xErrorLayer.Size = New System.Drawing.Size(215, 17)
-        Me.xErrorLayer.TabIndex = 7
-        Me.xErrorLayer.Text = "Could not connect to the level"
-        Me.xErrorLayer.Visible = False
+        Me.xErrorLabel.AutoSize = True
+        Me.xErrorLabel.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.xErrorLabel.ForeColor = System.Drawing.Color.Red
+        Me.xErrorLabel.Location = New System.Drawing.Point(30, 11)
+        Me.xErrorLabel.Name = "xErrorLabel"
+        Me.xErrorLabel.Size = New System.Drawing.Size(215, 17)
+        Me.xErrorLabel.TabIndex = 7
+        Me.xErrorLabel.Text = "Could not connect to the level"
+        Me.xErrorLabel.Visible = False
         '
         'ConnectForm
         '
@@ -113,7 +113,7 @@ Partial Class ConnectForm
         Me.CancelButton = Me.xCancelButton
         Me.ClientSize = New System.Drawing.Size(274, 155)
         Me.ControlBox = False
-        Me.Controls.Add(Me.xErrorLayer)
+        Me.Controls.Add(Me.xErrorLabel)
         Me.Controls.Add(Me.xLiveCheckBox)
         Me.Controls.Add(Me.xConnectButton)
         Me.Controls.Add(Me.xCancelButton)
@@ -140,5 +140,5 @@ Partial Class ConnectForm
     Friend WithEvents xCancelButton As System.Windows.Forms.Button
     Friend WithEvents xConnectButton As System.Windows.Forms.Button
     Friend WithEvents xLiveCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents xErrorLayer As System.Windows.Forms.Label
+    Friend WithEvents xErrorLabel As System.Windows.Forms.Label
 End Class

@@ -19,7 +19,7 @@ Public Class ConnectForm
 
         ' Set isError before showing the form; it is only read on load.
         If Me.isError Then
-            Me.xErrorLayer.Visible = True
+            Me.xErrorLabel.Visible = True
         End If
 
     End Sub

@@ -289,10 +289,10 @@ Public Class MainForm
 
         'Initialize all images and FOLDERS for bricks
         ' Texture images for the map editor
-        uTempPanel.AutoScroll = True
-        uTempPanel.AutoScrollMinSize = New Size(100, 100)
+        xEditAreaPanel.AutoScroll = True
+        xEditAreaPanel.AutoScrollMinSize = New Size(100, 100)
         _editArea = New LevelEditor(Me)
-        uTempPanel.Controls.Add(_editArea)
+        xEditAreaPanel.Controls.Add(_editArea)
         _miniMap = New Minimap()
         _editArea.miniMap = _miniMap
         xToolContainer.ContentPanel.Controls.Add(_miniMap)

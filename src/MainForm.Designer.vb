@@ -28,12 +28,12 @@ Partial Class MainForm
         Me.xOptionsMenuButton = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.xExitMenuButton = New System.Windows.Forms.ToolStripMenuItem()
-        Me.LevelToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ConnectionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.xConnectMenuButton = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.xSendChangesMenuButton = New System.Windows.Forms.ToolStripMenuItem()
         Me.xLiveEditMenuButton = New System.Windows.Forms.ToolStripMenuItem()
-        Me.LevelToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LevelToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.xNewMenuButton = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
         Me.xLoadLevelMenuButton = New System.Windows.Forms.ToolStripMenuItem()
@@ -52,7 +52,7 @@ Partial Class MainForm
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
         Me.xAboutMenuButton = New System.Windows.Forms.ToolStripMenuItem()
         Me.xToolContainer = New System.Windows.Forms.ToolStripContainer()
-        Me.uTempPanel = New System.Windows.Forms.Panel()
+        Me.xEditAreaPanel = New System.Windows.Forms.Panel()
         Me.xToolsToolStrip = New System.Windows.Forms.ToolStrip()
         Me.xNewToolButton = New System.Windows.Forms.ToolStripButton()
         Me.xLoadToolButton = New System.Windows.Forms.ToolStripButton()
@@ -99,7 +99,7 @@ Partial Class MainForm
         '
         'xMenuStrip
         '
-        Me.xMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AccountToolStripMenuItem, Me.LevelToolStripMenuItem, Me.LevelToolStripMenuItem1, Me.ToolsToolStripMenuItem, Me.AboutToolStripMenuItem})
+        Me.xMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AccountToolStripMenuItem, Me.ConnectionToolStripMenuItem, Me.LevelToolStripMenuItem, Me.ToolsToolStripMenuItem, Me.AboutToolStripMenuItem})
         Me.xMenuStrip.Location = New System.Drawing.Point(0, 0)
         Me.xMenuStrip.Name = "xMenuStrip"
         Me.xMenuStrip.Size = New System.Drawing.Size(984, 24)
@@ -136,12 +136,12 @@ Partial Class MainForm
         Me.xExitMenuButton.Size = New System.Drawing.Size(116, 22)
         Me.xExitMenuButton.Text = "E&xit"
         '
-        'LevelToolStripMenuItem
+        'ConnectionToolStripMenuItem
         '
-        Me.LevelToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.xConnectMenuButton, Me.ToolStripSeparator2, Me.xSendChangesMenuButton, Me.xLiveEditMenuButton})
-        Me.LevelToolStripMenuItem.Name = "LevelToolStripMenuItem"
-        Me.LevelToolStripMenuItem.Size = New System.Drawing.Size(81, 20)
-        Me.LevelToolStripMenuItem.Text = "Connection"
+        Me.ConnectionToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.xConnectMenuButton, Me.ToolStripSeparator2, Me.xSendChangesMenuButton, Me.xLiveEditMenuButton})
+        Me.ConnectionToolStripMenuItem.Name = "ConnectionToolStripMenuItem"
+        Me.ConnectionToolStripMenuItem.Size = New System.Drawing.Size(81, 20)
+        Me.ConnectionToolStripMenuItem.Text = "Connection"
         '
         'xConnectMenuButton
         '
@@ -167,12 +167,12 @@ Partial Class MainForm
         Me.xLiveEditMenuButton.Size = New System.Drawing.Size(149, 22)
         Me.xLiveEditMenuButton.Text = "Live Edit"
         '
-        'LevelToolStripMenuItem1
+        'LevelToolStripMenuItem
         '
-        Me.LevelToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.xNewMenuButton, Me.ToolStripSeparator5, Me.xLoadLevelMenuButton, Me.xSaveLevelMenuButton, Me.ToolStripSeparator6, Me.xClearMenuButton, Me.MinimapToolStripMenuItem})
-        Me.LevelToolStripMenuItem1.Name = "LevelToolStripMenuItem1"
-        Me.LevelToolStripMenuItem1.Size = New System.Drawing.Size(46, 20)
-        Me.LevelToolStripMenuItem1.Text = "Level"
+        Me.LevelToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.xNewMenuButton, Me.ToolStripSeparator5, Me.xLoadLevelMenuButton, Me.xSaveLevelMenuButton, Me.ToolStripSeparator6, Me.xClearMenuButton, Me.MinimapToolStripMenuItem})
+        Me.LevelToolStripMenuItem.Name = "LevelToolStripMenuItem"
+        Me.LevelToolStripMenuItem.Size = New System.Drawing.Size(46, 20)
+        Me.LevelToolStripMenuItem.Text = "Level"
         '
         'xNewMenuButton
         '
@@ -280,7 +280,7 @@ Partial Class MainForm
         '
         'xToolContainer.ContentPanel
         '
-        Me.xToolContainer.ContentPanel.Controls.Add(Me.uTempPanel)
+        Me.xToolContainer.ContentPanel.Controls.Add(Me.xEditAreaPanel)
         Me.xToolContainer.ContentPanel.Size = New System.Drawing.Size(960, 616)
         Me.xToolContainer.Dock = System.Windows.Forms.DockStyle.Fill
         '
@@ -296,15 +296,15 @@ Partial Class MainForm
         Me.xToolContainer.Text = "ToolStripContainer3"
         Me.xToolContainer.TopToolStripPanelVisible = False
         '
-        'uTempPanel
+        'xEditAreaPanel
         '
-        Me.uTempPanel.AutoScroll = True
-        Me.uTempPanel.BackColor = System.Drawing.SystemColors.Control
-        Me.uTempPanel.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.uTempPanel.Location = New System.Drawing.Point(0, 0)
-        Me.uTempPanel.Name = "uTempPanel"
-        Me.uTempPanel.Size = New System.Drawing.Size(960, 616)
-        Me.uTempPanel.TabIndex = 2
+        Me.xEditAreaPanel.AutoScroll = True
+        Me.xEditAreaPanel.BackColor = System.Drawing.SystemColors.Control
+        Me.xEditAreaPanel.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.xEditAreaPanel.Location = New System.Drawing.Point(0, 0)
+        Me.xEditAreaPanel.Name = "xEditAreaPanel"
+        Me.xEditAreaPanel.Size = New System.Drawing.Size(960, 616)
+        Me.xEditAreaPanel.TabIndex = 2
         '
         'xToolsToolStrip
         '
@@ -405,7 +405,7 @@ Partial Class MainForm
     Friend WithEvents xOptionsMenuButton As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents xExitMenuButton As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents LevelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConnectionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents xLiveEditMenuButton As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents xToolContainer As System.Windows.Forms.ToolStripContainer
     Friend WithEvents xStatusLabel As System.Windows.Forms.ToolStripStatusLabel
@@ -413,7 +413,7 @@ Partial Class MainForm
     Friend WithEvents xConnectMenuButton As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents xProgressLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents LevelToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LevelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents xNewMenuButton As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents xLoadLevelMenuButton As System.Windows.Forms.ToolStripMenuItem
@@ -439,6 +439,6 @@ Partial Class MainForm
     Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents xToolPencilMenuButton As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents uTempPanel As System.Windows.Forms.Panel
+    Friend WithEvents xEditAreaPanel As System.Windows.Forms.Panel
     Friend WithEvents FillToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -125,7 +125,7 @@ Public Class ConnectionTests
         UiHelper.Answer(Of ConnectForm)(Sub(d)
                                             d.xLevelTextBox.Text = "A"
                                             UiHelper.Answer(Of ConnectForm)(Sub(again)
-                                                                                errorShown = again.xErrorLayer.Visible
+                                                                                errorShown = again.xErrorLabel.Visible
                                                                                 again.xCancelButton.PerformClick()
                                                                             End Sub)
                                             d.xConnectButton.PerformClick()

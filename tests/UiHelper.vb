@@ -18,7 +18,7 @@ Public Class UiHelper
     End Function
 
     Public Shared Function EditArea(form As MainForm) As LevelEditor
-        Return form.uTempPanel.Controls.OfType(Of LevelEditor)().First()
+        Return form.xEditAreaPanel.Controls.OfType(Of LevelEditor)().First()
     End Function
 
     Public Shared Function Palette(form As MainForm) As List(Of BrickToolButton)
