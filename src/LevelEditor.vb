@@ -21,14 +21,14 @@ Public Class LevelEditor
     Property ForceReload As Boolean
 
     Public isMouseDown As Boolean = False
-    Dim lckImage As Object
+    Dim imageLock As Object
 
     Public Sub New()
-        lckImage = New Object
+        imageLock = New Object
     End Sub
 
     Public Sub New(ByVal base As MainForm)
-        lckImage = New Object
+        imageLock = New Object
         Me.baseForm = base
 
         Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.DoubleBuffer, True)
@@ -52,19 +52,19 @@ Public Class LevelEditor
 
         If writeBlank = False Then Exit Sub
 
-        SyncLock lckImage
+        SyncLock imageLock
             Dim grfx As Graphics = Graphics.FromImage(Image)
 
             ' The outer ring becomes brick 9 on layer 0, and the corners are drawn twice. A width
             ' or height under 3 leaves no interior.
             For x As Integer = 0 To width - 1
-                DrawBrick(New Block(x, 0, 9, 0), grfx)
-                DrawBrick(New Block(x, height - 1, 9, 0), grfx)
+                DrawBrick(New Block(x, 0, World.DEFAULT_BORDER, World.BRICK_LAYER), grfx)
+                DrawBrick(New Block(x, height - 1, World.DEFAULT_BORDER, World.BRICK_LAYER), grfx)
             Next
 
             For y As Integer = 0 To height - 1
-                DrawBrick(New Block(0, y, 9, 0), grfx)
-                DrawBrick(New Block(width - 1, y, 9, 0), grfx)
+                DrawBrick(New Block(0, y, World.DEFAULT_BORDER, World.BRICK_LAYER), grfx)
+                DrawBrick(New Block(width - 1, y, World.DEFAULT_BORDER, World.BRICK_LAYER), grfx)
             Next
 
             For x As Integer = 1 To width - 2
@@ -85,7 +85,7 @@ Public Class LevelEditor
         ResizeMap(map.width, map.height, False)
         ForceReload = False
 
-        SyncLock lckImage
+        SyncLock imageLock
             Dim grfx As Graphics = Graphics.FromImage(Image)
             For x As Integer = 0 To map.width - 1
                 For y As Integer = 0 To map.height - 1
@@ -103,7 +103,7 @@ Public Class LevelEditor
 
     End Sub
     Public Sub DrawBrick(ByVal brick As Block)
-        SyncLock lckImage
+        SyncLock imageLock
             Dim grfx As Graphics = Graphics.FromImage(Image)
             DrawBrick(brick, grfx)
             grfx.Dispose()
@@ -113,57 +113,57 @@ Public Class LevelEditor
     ''' The block's X and Y must lie within the current world size, because they index world.blocks
     ''' directly.
     ''' </summary>
-    Private Sub DrawBrick(ByVal _new As Block, ByRef grfx As Graphics)
+    Private Sub DrawBrick(ByVal newBlock As Block, ByRef grfx As Graphics)
 
-        Dim brick As Block = world.blocks(_new.X)(_new.Y)(1)
-        Dim background As Block
+        Dim background As Block = world.blocks(newBlock.X)(newBlock.Y)(World.BACKGROUND_LAYER)
+        Dim foreground As Block
 
 
-        If _new.Layer = 2 OrElse _new.Layer = 0 Then
+        If newBlock.Layer = World.DECORATION_LAYER OrElse newBlock.Layer = World.BRICK_LAYER Then
 
-            ' A cell whose background is already empty and gets another empty background also
-            ' loses its foreground brick.
-            If Not (world.blocks(_new.X)(_new.Y)(0).Brick <> 0 = True) Then
-                If Not (_new.Brick <> 0 = True) Then
-                    If world.blocks(_new.X)(_new.Y)(1).Brick <> 0 = True Then
-                        world.blocks(_new.X)(_new.Y)(1) = New Block(_new.X, _new.Y, 0, 1)
-                        brick = New Block(_new.X, _new.Y, 0, 1)
+            ' A cell whose foreground is already empty and gets another empty foreground also
+            ' loses its background.
+            If world.blocks(newBlock.X)(newBlock.Y)(World.BRICK_LAYER).Brick = 0 Then
+                If newBlock.Brick = 0 Then
+                    If world.blocks(newBlock.X)(newBlock.Y)(World.BACKGROUND_LAYER).Brick <> 0 Then
+                        world.blocks(newBlock.X)(newBlock.Y)(World.BACKGROUND_LAYER) = New Block(newBlock.X, newBlock.Y, 0, World.BACKGROUND_LAYER)
+                        background = New Block(newBlock.X, newBlock.Y, 0, World.BACKGROUND_LAYER)
                     End If
                 End If
             End If
-            world.blocks(_new.X)(_new.Y)(0) = _new
-            background = _new
+            world.blocks(newBlock.X)(newBlock.Y)(World.BRICK_LAYER) = newBlock
+            foreground = newBlock
         Else
-            world.blocks(_new.X)(_new.Y)(1) = _new
-            brick = _new
-            background = world.blocks(_new.X)(_new.Y)(0)
+            world.blocks(newBlock.X)(newBlock.Y)(World.BACKGROUND_LAYER) = newBlock
+            background = newBlock
+            foreground = world.blocks(newBlock.X)(newBlock.Y)(World.BRICK_LAYER)
         End If
 
-        ' The foreground is drawn first, and a nonzero background is then drawn over it, so a
-        ' nonzero background hides the foreground.
-        grfx.DrawImage(Bricks(brick.Brick), _new.X * 16, _new.Y * 16, 16, 16)
+        ' The background is drawn first, and a nonzero foreground is then drawn over it, so a
+        ' nonzero foreground hides the background.
+        grfx.DrawImage(Bricks(background.Brick), newBlock.X * 16, newBlock.Y * 16, 16, 16)
 
-        If background.Brick <> 0 Then
+        If foreground.Brick <> 0 Then
 
-            grfx.DrawImage(Bricks(background.Brick), _new.X * 16, _new.Y * 16, 16, 16)
+            grfx.DrawImage(Bricks(foreground.Brick), newBlock.X * 16, newBlock.Y * 16, 16, 16)
 
         End If
 
-        Dim res As Color = miniMap.Colors(background.Brick).Color
+        Dim res As Color = miniMap.Colors(foreground.Brick).Color
 
-        ' A background whose minimap colour is fully transparent shows the foreground brick
-        ' instead, or 0 when that brick has no image.
+        ' A foreground whose minimap colour is fully transparent shows the background instead,
+        ' or 0 when the background has no image.
         If res.A = 0 Then
-            miniMap.SetPixel(_new.X, _new.Y, If(Bricks(brick.Brick) IsNot Nothing, brick.Brick, 0))
+            miniMap.SetPixel(newBlock.X, newBlock.Y, If(Bricks(background.Brick) IsNot Nothing, background.Brick, 0))
         Else
-            miniMap.SetPixel(_new.X, _new.Y, background.Brick)
+            miniMap.SetPixel(newBlock.X, newBlock.Y, foreground.Brick)
         End If
 
         ' Bulk drawing sets ForceReload to False to skip per-cell invalidation, then repaints once
         ' at the end.
         If ForceReload = True Then
-            Me.Invalidate(New Rectangle(_new.X * 16, _new.Y * 16, 16, 16))
-            miniMap.Invalidate(New Rectangle(_new.X, _new.Y, 1, 1))
+            Me.Invalidate(New Rectangle(newBlock.X * 16, newBlock.Y * 16, 16, 16))
+            miniMap.Invalidate(New Rectangle(newBlock.X, newBlock.Y, 1, 1))
         End If
     End Sub
 
