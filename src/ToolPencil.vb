@@ -11,11 +11,9 @@ Public Class ToolPencil
         Console.WriteLine((e.X \ 16) & "-" & (e.Y \ 16))
         ' Pixels map to 16-pixel cells, so x = 37 gives column 2.
         Dim brick = New Block((e.X \ 16), e.Y \ 16, baseEditor.baseForm.SelectedBrick.id, 0)
-        ' Ids 500 and up go to the background layer 1. Keep this threshold matched with
-        ' OnMouseMove.
-        Dim isBl As Boolean = brick.Brick > 499
-        If isBl Then
-            brick.Layer = 1
+        ' Ids from BACKGROUND_START up go to the background layer.
+        If brick.Brick >= World.BACKGROUND_START Then
+            brick.Layer = World.BACKGROUND_LAYER
         End If
         baseEditor.DrawBrick(brick)
     End Sub
@@ -24,10 +22,10 @@ Public Class ToolPencil
         If baseEditor.baseForm.SelectedBrick Is Nothing Then Return
         If baseEditor.isMouseDown Then
             Dim brick = New Block((e.X \ 16), e.Y \ 16, baseEditor.baseForm.SelectedBrick.id, 0)
-            If Not (brick.Brick < 500) Then
-                brick.Layer = 1
+            If brick.Brick >= World.BACKGROUND_START Then
+                brick.Layer = World.BACKGROUND_LAYER
             End If
-                baseEditor.DrawBrick(brick)
+            baseEditor.DrawBrick(brick)
 
         End If
 
@@ -35,8 +33,6 @@ Public Class ToolPencil
     End Sub
 
     Public Overrides Sub OnMouseUp(e As MouseEventArgs)
-        ' Cleared before the selection check, so a selection cleared mid-drag still ends the drag.
         baseEditor.isMouseDown = False
-        If baseEditor.baseForm.SelectedBrick Is Nothing Then Return
     End Sub
 End Class
