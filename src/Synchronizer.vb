@@ -113,20 +113,10 @@ Public Class Synchronizer
     ''' returns empty.
     ''' </summary>
     Public Function DeRot(ByVal str As String) As String
-        Dim [out] As String = String.Empty
-        Dim i As Integer = 0
-        While True
-            If Not (i < str.Length) Then
-                Exit While
-            End If
-            Dim c As Char = str(i)
+        Dim result As String = String.Empty
+        For Each c As Char In str
             Dim b As Integer = Asc(c)
-            Dim l As Boolean
             If b >= 97 And b <= 122 Then
-                l = True
-            Else : l = False
-            End If
-            If l Then
                 ' Letters after 'm' (109) shift back, the rest forward, so case is kept: 'a' (97)
                 ' becomes 'n' (110), 'z' (122) becomes 'm' (109).
                 If b > 109 Then
@@ -139,10 +129,9 @@ Public Class Synchronizer
                 Else : b = b + 13
                 End If
             End If
-            [out] = [out] & Chr(b)
-            i = i + 1
-        End While
-        Return [out]
+            result = result & Chr(b)
+        Next
+        Return result
     End Function
 
     ''' <summary>
@@ -152,17 +141,12 @@ Public Class Synchronizer
     Public Function Shuffle(ByVal l As List(Of Block))
         Dim tem As Block
         Dim r As New Random()
-        Dim i As Integer = 0
-        While True
-            If Not (i <= l.Count - 1) Then
-                Exit While
-            End If
+        For i As Integer = 0 To l.Count - 1
             Dim rn As Integer = r.Next(0, l.Count)
             tem = l.Item(i)
             l.Item(i) = l.Item(rn)
             l.Item(rn) = tem
-            i = i + 1
-        End While
+        Next
         Return l
     End Function
 
@@ -171,10 +155,7 @@ Public Class Synchronizer
     ''' afresh, and ends once a pass gets no block confirmed.
     ''' </summary>
     Public Sub SyncWithClient()
-        Dim x, y, z As Integer
-        Dim width As Integer = ClientWorld.width
-        Dim sWidth As Integer = ServerWorld.width
-        If width <> sWidth OrElse ClientWorld.height <> ServerWorld.height Then
+        If ClientWorld.width <> ServerWorld.width OrElse ClientWorld.height <> ServerWorld.height Then
             Throw New Exception("Incompatible world sizes")
         End If
         SyncClient = True
@@ -182,70 +163,49 @@ Public Class Synchronizer
         _totalBlocks = 0
         _blockList.Clear()
         _blocksPlaced.Clear()
-        Dim lastWidth As Integer = ClientWorld.width - 1
-        Dim lastHeight As Integer = ClientWorld.height - 1
-        x = 0
-        While True
-            If Not (x <= lastWidth) Then
-                Exit While
-            End If
-            y = 0
-            While True
-                If Not (y <= lastHeight) Then
-                    Exit While
-                End If
-                z = 0
-                While True
-                    If Not (z <= 1) Then
-                        Exit While
-                    End If
+        For x As Integer = 0 To ClientWorld.width - 1
+            For y As Integer = 0 To ClientWorld.height - 1
+                For z As Integer = 0 To 1
                     ' Only Brick is compared, on both layers (z 0 and 1). The client's block is
                     ' queued.
                     If ClientWorld.blocks(x)(y)(z).Brick <> ServerWorld.blocks(x)(y)(z).Brick Then
                         _totalBlocks += 1
                         _blockList.Add(ClientWorld.blocks(x)(y)(z))
                     End If
-                    z = z + 1
-                End While
-                y = y + 1
-            End While
-            x = x + 1
-        End While
+                Next
+            Next
+        Next
 
         Console.WriteLine("Syncing client")
-        Dim keepGoing As Boolean = True
-        If keepGoing Then
-            While True
-                ' Sleeps 10 ms per queued block, so 200 queued blocks make each pass take about 2
-                ' seconds.
-                For Each brick As Block In _blockList
-                    _connection.Send(_token, brick.Layer, brick.X, brick.Y, brick.Brick)
-                    System.Threading.Thread.Sleep(10)
+        While True
+            ' Sleeps 10 ms per queued block, so 200 queued blocks make each pass take about 2
+            ' seconds.
+            For Each brick As Block In _blockList
+                _connection.Send(_token, brick.Layer, brick.X, brick.Y, brick.Brick)
+                System.Threading.Thread.Sleep(10)
+            Next
+            ' With no differing blocks both counters are 0, so this exits after the first
+            ' pass.
+            If _syncBlocks < _totalBlocks Then
+
+                ' Snapshot and clear so confirmed blocks leave _blockList once and the next
+                ' pass starts with an empty placed list.
+                Dim placed As New List(Of Block)
+                placed.AddRange(_blocksPlaced)
+                _blocksPlaced.Clear()
+                For Each brick As Block In placed
+                    _blockList.Remove(brick)
                 Next
-                ' With no differing blocks both counters are 0, so this exits after the first
-                ' pass.
-                If _syncBlocks < _totalBlocks Then
+                Console.WriteLine("Did a pass, still missing: " & _syncBlocks & "/" & _totalBlocks)
+                ' The server took none of the blocks sent, so another pass would not either.
+                If placed.Count = 0 Then Exit While
+            Else
 
-                    ' Snapshot and clear so confirmed blocks leave _blockList once and the next
-                    ' pass starts with an empty placed list.
-                    Dim _tempHolder As New List(Of Block)
-                    _tempHolder.AddRange(_blocksPlaced)
-                    _blocksPlaced.Clear()
-                    For Each brick As Block In _tempHolder
-                        _blockList.Remove(brick)
-                    Next
-                    Console.WriteLine("Did a pass, still missing: " & _syncBlocks & "/" & _totalBlocks)
-                    ' The server took none of the blocks sent, so another pass would not either.
-                    If _tempHolder.Count = 0 Then Exit While
-                Else
-
-                    keepGoing = False
-                    _syncBlocks = 1
-                    _totalBlocks = 1
-                    Exit While
-                End If
-            End While
-        End If
+                _syncBlocks = 1
+                _totalBlocks = 1
+                Exit While
+            End If
+        End While
 
         ' An exception inside the loop skips this line and leaves SyncClient True.
         SyncClient = False
