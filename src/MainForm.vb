@@ -15,29 +15,12 @@ Public Class Block
     Public Dir As Integer 'facing for npcs, portals
 
     Public Sub New()
-        X = 0
-        Y = 0
-        Brick = 0
-        Layer = 0
-
-        Num = 0
-        Dest = 0
-        Dir = 0
     End Sub
 
     ''' <summary>
     ''' Fields not given as arguments (Num, Dest, Dir) stay 0.
     ''' </summary>
     Public Sub New(ByVal x As Integer, ByVal y As Integer, ByVal brick As Integer, ByVal layer As Integer)
-        Me.X = 0
-        Me.Y = 0
-        Me.Brick = 0
-        Me.Layer = 0
-
-        Num = 0
-        Dest = 0
-        Dir = 0
-
         Me.Brick = brick
         Me.Layer = layer
         Me.X = x
@@ -45,15 +28,6 @@ Public Class Block
     End Sub
 
     Public Sub New(ByVal x As Integer, ByVal y As Integer, ByVal brick As Integer, ByVal layer As Integer, ByVal msg As String) 'for gates and decoration text blocks
-        Me.X = 0
-        Me.Y = 0
-        Me.Brick = 0
-        Me.Layer = 0
-
-        Num = 0
-        Dest = 0
-        Dir = 0
-
         Me.Brick = brick
         Me.Layer = layer
         Me.X = x
@@ -64,14 +38,6 @@ Public Class Block
     ''' Only Num is set beyond the position, brick and layer. Dest and Dir stay 0.
     ''' </summary>
     Public Sub New(ByVal x As Integer, ByVal y As Integer, ByVal brick As Integer, ByVal layer As Integer, ByVal num As Integer)
-        Me.X = 0
-        Me.Y = 0
-        Me.Brick = 0
-        Me.Layer = 0
-        Me.Num = 0
-        Dest = 0
-        Dir = 0
-
         Me.Brick = brick
         Me.Layer = layer
         Me.X = x
@@ -84,15 +50,6 @@ Public Class Block
     ''' order.
     ''' </summary>
     Public Sub New(ByVal x As Integer, ByVal y As Integer, ByVal brick As Integer, ByVal layer As Integer, ByVal facing As Integer, ByVal id As Integer, ByVal finish As Integer) 'npcs and levers
-        Me.X = 0
-        Me.Y = 0
-        Me.Brick = 0
-        Me.Layer = 0
-
-        Num = 0
-        Dest = 0
-        Dir = 0
-
         Me.Brick = brick
         Me.Layer = layer
         Me.X = x
@@ -127,7 +84,7 @@ Public Class Block
         Return New Block(CInt(m(Synchronizer.CoindoorX)), CInt(m(Synchronizer.CoindoorY)), CInt(m(Synchronizer.CoindoorBrick)), 0, CInt(m(Synchronizer.CoindoorCount)))
     End Function
 
-    Public Shared Function FromSoundPacket(ByRef m As Message) As Block
+    Public Shared Function FromSoundPacket(ByVal m As Message) As Block
         Return New Block(CInt(m(Synchronizer.SoundX)), CInt(m(Synchronizer.SoundY)), CInt(m(Synchronizer.SoundBrick)), 0, CInt(m(Synchronizer.SoundID)))
     End Function
 
