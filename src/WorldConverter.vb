@@ -9,7 +9,7 @@ Public Class WorldConverter
             ' These ids have no counterpart in the other numbering and all collapse to 127, so
             ' converting back with AnimatorToEE yields 0 for them. This check must stay ahead of
             ' the 0..63 range, or id 0 and 43 would shift to 128 and 171.
-            If id = 0 Or id = 43 Or id = 77 Or id = 83 Or id = 242 Or id = 1000 Then : Return 127 : End If
+            If id = 0 Or id = 43 Or id = 77 Or id = 83 Or id = 242 Or id = 1000 Then Return 127
 
             ' Worked mapping: 10 becomes 138, 550 becomes 294, and 700 falls through to 1724.
             If id >= 0 And id <= 63 Then
@@ -21,7 +21,7 @@ Public Class WorldConverter
             End If
         End Function
         Public Function AnimatorToEE(id As Integer) As Integer
-            If id = 127 Then : Return 0 : End If
+            If id = 127 Then Return 0
 
             ' Inverse of EEToAnimator: 128..191 returns to 0..63 and 244..344 returns to 500..600.
             ' Everything else has 1024 subtracted.
@@ -66,8 +66,6 @@ Public Class WorldConverter
         End Select
     End Sub
     Public Sub New(ByVal world As World)
-        currWorld = New World()
-
         colors = New System.Drawing.Pen(700) {}
 
         currWorld = world
@@ -112,26 +110,26 @@ Public Class WorldConverter
     Private Sub SaveDataOld(ByVal fileName As String)
         Dim bw As System.IO.BinaryWriter
         Dim x As Short
-        Dim cx As Short
-        Dim cz As Short
-        Dim cy As Short
+        Dim width As Short
+        Dim height As Short
+        Dim lastX As Short
 
         bw = New System.IO.BinaryWriter(New System.IO.FileStream(fileName, System.IO.FileMode.Create, System.IO.FileAccess.Write))
 
-        cx = CShort(currWorld.width)
+        width = CShort(currWorld.width)
         ' CShort throws OverflowException for a width or height above 32767.
-        cz = CShort(currWorld.height)
+        height = CShort(currWorld.height)
 
-        bw.Write(cx)
-        bw.Write(cz)
+        bw.Write(width)
+        bw.Write(height)
 
         bw.Write(CByte(&H2))
         bw.Write(False)
 
-        cy = CShort(cx - 1)
+        lastX = CShort(width - 1)
 
-        For x = 0 To cy
-            For y As Short = 0 To CShort(cz - 1)
+        For x = 0 To lastX
+            For y As Short = 0 To CShort(height - 1)
                 bw.Write(CShort(currWorld.blocks(x)(y)(0).Brick))
                 bw.Write(CShort(currWorld.blocks(x)(y)(1).Brick))
             Next
@@ -142,9 +140,8 @@ Public Class WorldConverter
     Private Sub LoadDataXML(ByVal fileName As String)
         Dim serialise As System.Xml.Serialization.XmlSerializer
         Dim reader As System.IO.StreamReader
-        Dim isEmpty As Boolean = String.IsNullOrEmpty(fileName)
 
-        If isEmpty Then : Throw New ArgumentException("File Name cannot be empty", "data") : End If
+        If String.IsNullOrEmpty(fileName) Then Throw New ArgumentException("File Name cannot be empty", "fileName")
 
         ' The serializer is built from the current instance's type, so currWorld must be non-null
         ' here, which every constructor guarantees.
@@ -180,10 +177,9 @@ Public Class WorldConverter
 
         serialise = New System.Xml.Serialization.XmlSerializer(currWorld.GetType())
 
-        Dim isEmpty As Boolean = String.IsNullOrEmpty(fileName)
 
         ' An empty name writes nothing and raises no error, unlike loading, which throws.
-        If isEmpty Then : Return : End If
+        If String.IsNullOrEmpty(fileName) Then Return
 
         writer = New System.IO.StreamWriter(fileName)
 
@@ -279,9 +275,9 @@ Public Class WorldConverter
         If isV5 Then
             br.ReadInt16()
 
-            Dim unknownInt = Integer.Parse(CStr(br.ReadInt16()))
+            br.ReadInt16()
 
-            currWorld = New World(Integer.Parse(CStr(br.ReadInt16())), Integer.Parse(CStr(br.ReadInt16())))
+            currWorld = New World(br.ReadInt16(), br.ReadInt16())
 
             Dim blockId As Integer
 
@@ -291,23 +287,23 @@ Public Class WorldConverter
                 For y As Integer = 0 To currWorld.height - 1 ''for every column
                     For x As Integer = 0 To currWorld.width - 1 ''for every row
 
-                        blockId = convert.AnimatorToEE(Integer.Parse(CStr(br.ReadInt16())))
+                        blockId = convert.AnimatorToEE(br.ReadInt16())
 
                         currWorld.blocks(x)(y)(z) = New Block(x, y, blockId, z)
                     Next
                 Next
             Next
         ElseIf New String(header) = "ANIMATOR SAV V04" Then
-            currWorld = New World(Integer.Parse(CStr(br.ReadInt16())), Integer.Parse(CStr(br.ReadInt16())))
+            currWorld = New World(br.ReadInt16(), br.ReadInt16())
 
-            Dim unknownInt = Integer.Parse(CStr(br.ReadInt16()))
+            br.ReadInt16()
             Dim blockId As Integer
 
             For z As Integer = 1 To 0 Step -1 ''for every layer in the block
                 For y As Integer = 0 To currWorld.height - 1 ''for every column
                     For x As Integer = 0 To currWorld.width - 1 ''for every row
 
-                        blockId = convert.AnimatorToEE(Integer.Parse(CStr(br.ReadInt16())))
+                        blockId = convert.AnimatorToEE(br.ReadInt16())
 
                         currWorld.blocks(x)(y)(z) = New Block(x, y, blockId, z)
                     Next
