@@ -6,7 +6,7 @@ Public Class MainForm
     Private Delegate Sub VoidHandler()
     Private _client As ReservedTypeOne
     Private _connection As ReservedTypeTwo
-    Private _vault As LevelEditorOptions
+    Private _options As LevelEditorOptions
     Private _levelId As String
     Private _levelCode As String
     Private _miniMap As Minimap
@@ -98,10 +98,10 @@ Public Class MainForm
     ''' Called when the synchronizer successfully retrieves the world
     ''' </summary>
     ''' <param name="sync">The sender of the event (this sync)</param>
-    ''' <param name="levelCode">The level code</param>
-    Private Sub _sync_GotWorld(sync As Synchronizer, levelCode As World)
+    ''' <param name="newWorld">The level as the server has it</param>
+    Private Sub _sync_GotWorld(sync As Synchronizer, newWorld As World)
         If Not _isLiveEdit Then Return
-        _editArea.LoadMap(levelCode)
+        _editArea.LoadMap(newWorld)
     End Sub
 
     ''' <summary>
@@ -122,7 +122,7 @@ Public Class MainForm
     ''' <param name="total">The total number of sync updates</param>
     Private Sub _sync_SyncUpdate(sender As Synchronizer, current As Integer, total As Integer)
         Dim percent As Integer
-        percent = CInt(CDbl(current) / total * 100)
+        percent = CInt(current / total * 100)
         WriteProgress(current & "/" & total & " (" & percent & "%)")
         SetProgress(percent)
     End Sub
@@ -317,15 +317,14 @@ Public Class MainForm
                 Dim line As String() = parser.ReadFields()
                 If line.Length = 2 Then
                     'File formatting check
-                    Dim success As Boolean = False
                     Dim id As Integer = 0
-                    success = Integer.TryParse(line(0), id)
+                    Dim success = Integer.TryParse(line(0), id)
                     If success Then
                         'Integer conversion check
                         Dim brickColor As Color
                         If line(1).Length = 6 Then
                             'Attempt hex conversion
-                            Dim colorStr = line(1).ToString()
+                            Dim colorStr = line(1)
                             brickColor = ColorTranslator.FromHtml("#" & colorStr)
                         Else
                             'Attempt decimal conversion
@@ -402,13 +401,11 @@ Public Class MainForm
                         End If
 
                         currTool = New ToolStrip()
-                        categoryName = CStr(currentRow(0))
+                        categoryName = currentRow(0)
                         Int32.TryParse(currentRow(1), categoryNumber)
-                        Exit Select
                     Case 2
-                        Dim success = False
                         Dim nr As Integer = 0
-                        success = Integer.TryParse(currentRow(0), nr)
+                        Dim success = Integer.TryParse(currentRow(0), nr)
                         If success Then
                             'Add new brick to current toolstrip
                             Dim newBrick = New BrickToolButton(nr, _bricks(nr), Me)
@@ -429,12 +426,10 @@ Public Class MainForm
 
                             ' Add the palette tabs with a selection of bricks
                             currTool = New ToolStrip()
-                            categoryName = CStr(currentRow(0))
+                            categoryName = currentRow(0)
                             Int32.TryParse(currentRow(1), categoryNumber)
 
                         End If
-
-                        Exit Select
                 End Select
             Catch ex As Exception
                 Console.WriteLine(ex.ToString())
@@ -448,18 +443,14 @@ Public Class MainForm
         End If
 
         'Build the actual palette
-        Dim count1 As Integer = 0
-        Do While count1 <= 5
-            Dim listToolStrips As List(Of ToolStrip) = finalBricks(count1)
+        For row As Integer = 0 To 5
+            Dim listToolStrips As List(Of ToolStrip) = finalBricks(row)
             listToolStrips.Reverse()
 
-            Dim categoryStrip As ToolStrip
-            For Each categoryStrip In listToolStrips
-                xToolContainer.BottomToolStripPanel.Join(categoryStrip, count1)
-            Next categoryStrip
-
-            count1 += 1
-        Loop
+            For Each categoryStrip As ToolStrip In listToolStrips
+                xToolContainer.BottomToolStripPanel.Join(categoryStrip, row)
+            Next
+        Next
     End Sub
 
     Private Sub MenuExit_Click(sender As Object, e As EventArgs) Handles xExitMenuButton.Click
