@@ -48,23 +48,17 @@ Public Class Minimap
             ' first. A parent of 800x600 and a map of 200x150 give (575, 425).
             Me.Location = New Point(Me.Parent.ClientSize.Width - Me.Width - 25, Me.Parent.ClientSize.Height - Me.Height - 25)
 
-            Dim x As Integer
-            Dim xCount As Integer = Me.Width - 1
-            Dim yCount As Integer
-            Dim u As Integer
-
-            For x = 0 To xCount
+            For x As Integer = 0 To Me.Width - 1
                 Image.SetPixel(x, 0, Color.FromArgb(110, 110, 110))
                 Image.SetPixel(x, Me.Height - 1, Color.FromArgb(110, 110, 110))
             Next
-            yCount = Me.Height - 1
-            For u = 0 To yCount
-                Image.SetPixel(0, u, Color.FromArgb(110, 110, 110))
-                Image.SetPixel(Me.Width - 1, u, Color.FromArgb(110, 110, 110))
+            For y As Integer = 0 To Me.Height - 1
+                Image.SetPixel(0, y, Color.FromArgb(110, 110, 110))
+                Image.SetPixel(Me.Width - 1, y, Color.FromArgb(110, 110, 110))
             Next
-            For xCount = 1 To Me.Width - 2
-                For yCount = 1 To height - 2
-                    Image.SetPixel(xCount, yCount, Color.Black)
+            For x As Integer = 1 To Me.Width - 2
+                For y As Integer = 1 To height - 2
+                    Image.SetPixel(x, y, Color.Black)
                 Next
             Next
 
@@ -81,9 +75,7 @@ Public Class Minimap
         Else
             Dim cl As Pen = Pens.Black
             ' An id without an assigned pen draws black. An id outside 0 to 700 throws.
-            Dim exist As Boolean = Colors(id) IsNot Nothing
-
-            If exist Then cl = Colors(id)
+            If Colors(id) IsNot Nothing Then cl = Colors(id)
             Image.SetPixel(x, y, cl.Color)
         End If
 
