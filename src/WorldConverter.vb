@@ -345,7 +345,7 @@ Public Class WorldConverter
 
                 ' Ids below 500 go to the front layer and the rest go to the back layer, so each
                 ' pixel fills only one layer of its cell.
-                If blockValue < 500 Then
+                If blockValue < World.BACKGROUND_START Then
                     currWorld.blocks(x)(y)(0) = New Block(x, y, blockValue, 0)
                 Else
                     currWorld.blocks(x)(y)(1) = New Block(x, y, blockValue, 1)
