@@ -51,6 +51,17 @@ Public Class ConnectionTests
         Return world
     End Function
 
+    ''' <summary>Clicks the menu item, closes the dialog it shows and gives that dialog's type name.</summary>
+    Private Function DialogShownBy(item As ToolStripItem) As String
+        Dim shown As Form = Nothing
+        UiHelper.Answer(Of Form)(Sub(d)
+                                     shown = d
+                                     d.Close()
+                                 End Sub)
+        item.PerformClick()
+        Return shown.GetType().Name
+    End Function
+
     Private Sub ConnectLive()
         UiHelper.LogIn(_form, "ann@example.org")
         UiHelper.Connect(_form, _level, "key", True)
@@ -100,13 +111,7 @@ Public Class ConnectionTests
 
     <Test>
     Public Sub ConnectNeedsALogIn()
-        Dim shown As Form = Nothing
-        UiHelper.Answer(Of Form)(Sub(d)
-                                     shown = d
-                                     d.Close()
-                                 End Sub)
-        _form.xConnectMenuButton.PerformClick()
-        Assert.That(shown.GetType().Name, [Is].EqualTo("MessageBoxForm"))
+        Assert.That(DialogShownBy(_form.xConnectMenuButton), [Is].EqualTo("MessageBoxForm"))
         Assert.That(_form.xConnectMenuButton.Text, [Is].EqualTo("Connect"))
     End Sub
 
@@ -179,13 +184,7 @@ Public Class ConnectionTests
 
     <Test>
     Public Sub SendChangesNeedsAConnectionToALevelOfTheSameSize()
-        Dim shown As Form = Nothing
-        UiHelper.Answer(Of Form)(Sub(d)
-                                     shown = d
-                                     d.Close()
-                                 End Sub)
-        _form.xSendChangesMenuButton.PerformClick()
-        Assert.That(shown.GetType().Name, [Is].EqualTo("MessageBoxForm"))
+        Assert.That(DialogShownBy(_form.xSendChangesMenuButton), [Is].EqualTo("MessageBoxForm"))
         UiHelper.LogIn(_form, "ann@example.org")
         UiHelper.Connect(_form, _level, "key", False)
         UiHelper.Answer(Of NewLevelForm)(Sub(d)
