@@ -139,8 +139,12 @@ Public Class LevelEditor
             foreground = world.blocks(newBlock.X)(newBlock.Y)(World.BRICK_LAYER)
         End If
 
-        ' The background is drawn first, and a nonzero foreground is then drawn over it, so a
-        ' nonzero foreground hides the background.
+        ' The cell is emptied first, as the eraser's image is fully transparent. The background is
+        ' drawn next, and a nonzero foreground is then drawn over it, so a nonzero foreground hides
+        ' the background.
+        grfx.SetClip(New Rectangle(newBlock.X * 16, newBlock.Y * 16, 16, 16))
+        grfx.Clear(Color.Transparent)
+        grfx.ResetClip()
         grfx.DrawImage(Bricks(background.Brick), newBlock.X * 16, newBlock.Y * 16, 16, 16)
 
         If foreground.Brick <> 0 Then

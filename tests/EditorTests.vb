@@ -49,6 +49,16 @@ Public Class EditorTests
     End Sub
 
     <Test>
+    Public Sub ErasingBricksAndBackgroundsShowsEmptyCells()
+        Dim empty = Area.Image.GetPixel(7 * 16 + 8, 5 * 16 + 8)
+        UiHelper.Paint(_form, 500, 6, 6, 5)
+        UiHelper.Paint(_form, 11, 5, 6, 5)
+        UiHelper.Paint(_form, 0, 5, 6, 5)
+        UiHelper.Paint(_form, 0, 6, 6, 5)
+        Assert.That({Area.Image.GetPixel(5 * 16 + 8, 5 * 16 + 8), Area.Image.GetPixel(6 * 16 + 8, 5 * 16 + 8)}, [Is].EqualTo({empty, empty}))
+    End Sub
+
+    <Test>
     Public Sub ToolsPencilSelectsANewPencil()
         Dim last = _form.SelectedTool
         _form.xToolPencilMenuButton.PerformClick()
